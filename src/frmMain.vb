@@ -1,7 +1,7 @@
 Imports System.Windows 
 
 Public Class frmMain 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Any runtime error, including a failed browser launch, jumps to the final End, so the
         ' helper always exits without showing a message or the form.
         On Error GoTo done
