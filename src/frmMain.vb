@@ -96,14 +96,9 @@ done:
     ''' cannot go out of range.
     ''' </summary>
     Public Function GetCommandLineArgs() As String()
-        Dim args As String() = Nothing
-        Dim argTmp As String = String.Empty
         Dim argSeparator As String = "/"
 
-        argTmp = Microsoft.VisualBasic.Command()
-        args = argTmp.Split(argSeparator.ToCharArray())
-
-        Return args
+        Return Microsoft.VisualBasic.Command().Split(argSeparator.ToCharArray())
     End Function
 
 End Class
